@@ -1,0 +1,4 @@
+@Code
+    ViewBag.Title = "Home"
+End Code
+<h2>@ViewData("Message")</h2>
