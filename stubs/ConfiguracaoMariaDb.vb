@@ -1,6 +1,6 @@
 ' Stand-in glue for MariaDB in place of SQL Server: the EF6 configuration of Connector/NET 6.9.5,
 ' which does not know MariaDB's charset name utf8mb3; it is added as another name of utf8.
-' EF finds this class because it stands in the assembly of ContextoEscola.
+' Web.config names it as EF's codeConfigurationType.
 Imports System.Reflection
 
 Public Class ConfiguracaoMariaDb

@@ -65,8 +65,9 @@ Public Class SiteTests
         Assert.Matches("(?s)Alonso.*Anand.*Farias", lista)
         Assert.DoesNotContain("Justice", lista)
         Assert.Contains("Página 1 de", lista)
-        Assert.Matches("(?s)Li<.*Olivetto", Procurar("LI"))
-        Assert.DoesNotContain("Farias", Procurar("LI"))
+        Dim achados = Procurar("LI")
+        Assert.Matches("(?s)Li<.*Olivetto", achados)
+        Assert.DoesNotContain("Farias", achados)
         Assert.Matches("(?s)(Farias|Olivetto).*(Farias|Olivetto).*(Anand|Norman)", Ler("Estudante?ordenacaoOrdem=Data desc"))
         Dim proxima = Regex.Match(Procurar("A"), "href=""([^""]*pagina=2[^""]*)""").Groups(1).Value
         Dim pagina2 = Ler(proxima)
