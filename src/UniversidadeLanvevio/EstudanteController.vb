@@ -34,23 +34,18 @@ Public Class EstudanteController
         Select Case ordenacaoOrdem
             Case "Nome desc"
                 estudantes = estudantes.OrderByDescending(Function(est) est.SobreNome)
-                Exit Select
             Case "Data"
                 estudantes = estudantes.OrderBy(Function(est) est.DataMatricula)
-                Exit Select
             Case "Data desc"
                 estudantes = estudantes.OrderByDescending(Function(est) est.DataMatricula)
-                Exit Select
             Case Else
                 estudantes = estudantes.OrderBy(Function(est) est.SobreNome)
-                Exit Select
         End Select
 
         Dim tamanhoPagina As Integer = 3
         Dim numeroPaginaAtual As Integer = If(pagina, 1)
-        Dim numeroPagina = numeroPaginaAtual - 1
 
-        Return View(estudantes.ToPagedList(numeroPagina, tamanhoPagina))
+        Return View(estudantes.ToPagedList(numeroPaginaAtual - 1, tamanhoPagina))
 
     End Function
 

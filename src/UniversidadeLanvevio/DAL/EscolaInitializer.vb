@@ -21,8 +21,6 @@ Namespace UniversidadeLanvevio.DAL
         ''' </summary>
         Protected Overrides Sub Seed(ByVal context As ContextoEscola)
 
-            Dim matriculas As List(Of Matricula)
-
             Dim estudantes As New List(Of Estudante) From { _
                 New Estudante() With {.Nome = "Renato", .SobreNome = "Farias", _
                     .DataMatricula = DateTime.Parse("2005-09-01")}, _
@@ -62,21 +60,20 @@ Namespace UniversidadeLanvevio.DAL
             context.SaveChanges()
 
             ' InstrutorID is the instructor's position in the list above, so 1 is the first
-            ' instructor and 5 the last. The fourth instructor heads no department. CDec keeps the
-            ' budget a Decimal.
+            ' instructor and 5 the last. The fourth instructor heads no department.
             Dim departamentos As New List(Of Departamento) From { _
                 New Departamento() With {.Nome = "Inglês", _
-                                         .Orcamento = CDec(350000), .DataInicio = DateTime.Parse("2007-09-01"), _
+                                         .Orcamento = 350000, .DataInicio = DateTime.Parse("2007-09-01"), _
                     .InstrutorID = 1}, _
                 New Departamento() With {.Nome = "Matemática", _
-                                        .Orcamento = CDec(100000), .DataInicio = DateTime.Parse("2007-09-01"), _
+                                        .Orcamento = 100000, .DataInicio = DateTime.Parse("2007-09-01"), _
                                         .InstrutorID = 2}, _
                New Departamento() With {.Nome = "Engenharia", _
-                                        .Orcamento = CDec(350000), _
+                                        .Orcamento = 350000, _
                                         .DataInicio = DateTime.Parse("2007-09-01"), _
                                         .InstrutorID = 3}, _
                New Departamento() With {.Nome = "Economia", _
-                                         .Orcamento = CDec(100000), _
+                                         .Orcamento = 100000, _
                                          .DataInicio = DateTime.Parse("2007-09-01"), _
                                          .InstrutorID = 5} _
                                     }
@@ -135,7 +132,7 @@ Namespace UniversidadeLanvevio.DAL
             ' EstudanteID 1 to 7 map to the students above by position, and the eighth student has
             ' no enrollment. Each CursoID must be one of the explicit course IDs. Entries without
             ' Grau leave it unassigned.
-            matriculas = New List(Of Matricula) From { _
+            Dim matriculas As New List(Of Matricula) From { _
                 New Matricula() With {.EstudanteID = 1, _
                                       .CursoID = 1050, _
                                       .Grau = 1}, _
